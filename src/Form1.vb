@@ -11,9 +11,10 @@ Public Class Form1
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             Dim conteudo = My.Computer.FileSystem.ReadAllText(OpenFileDialog1.FileName)
+            If conteudo <> "" And Not conteudo.EndsWith(vbLf) Then conteudo &= vbCrLf
 
-            ' Rows are split on CR only, and the piece after the last CR is skipped. Each row
-            ' count here assumes the file ends with a line break.
+            ' Rows are split on CR only, and the piece after the last CR is skipped. A line break
+            ' is added above where the file doesn't end with one, so its last row is kept.
             Dim linhas() As String = conteudo.Split(Chr(13))
             Dim colunas() As String = linhas(0).Split(",")
             Label1.Text = "Tamanho do mapa: " _
@@ -34,9 +35,9 @@ Public Class Form1
                     'linha por linha
                     colunas = linhas(lin).Split(",")
                     For col As Integer = 0 To UBound(colunas)
-                        ' The value is parsed as UInt16 so that values above 255 reach this check
+                        ' The value is parsed as UInt32 so that values above 255 reach this check
                         ' instead of failing in ToByte.
-                        If (Convert.ToUInt16(colunas(col)) + offset) <= 255 Then
+                        If (Convert.ToUInt32(colunas(col)) + offset) <= 255 Then
                             tamanho += 1
                             mapa8bits.Add(Convert.ToByte(colunas(col)) + offset)
                         Else
@@ -63,8 +64,13 @@ Public Class Form1
                     colunas = linhas(lin).Split(",")
 
                     For col As Integer = 0 To UBound(colunas)
-                        tamanho += 1
-                        mapa16bits.Add(Convert.ToUInt16(colunas(col)) + offset)
+                        If (Convert.ToUInt32(colunas(col)) + offset) <= 65535 Then
+                            tamanho += 1
+                            mapa16bits.Add(Convert.ToUInt16(colunas(col)) + offset)
+                        Else
+                            MsgBox("Um elemento da Matriz excede o tamanho maximo para uma variavel de 16 Bits", MsgBoxStyle.Critical)
+                            Exit Sub
+                        End If
                     Next
                     ProgressBar1.PerformStep()
 
@@ -119,7 +125,7 @@ Public Class Form1
     Private Sub Label2_Click(sender As System.Object, e As System.EventArgs) Handles Label2.Click
         Dim inputOffset As String = InputBox("Digite o valor de offset que sera somado a todos os elementos do Tile Map:")
         ' Rejecting "." and "," keeps decimal text out of the integer offset.
-        If IsNumeric(inputOffset) And (inputOffset.Contains(".") = False) And (inputOffset.Contains(",") = False) Then
+        If IsNumeric(inputOffset) And UInt32.TryParse(inputOffset, Nothing) And (inputOffset.Contains(".") = False) And (inputOffset.Contains(",") = False) Then
             offset = Convert.ToUInt32(inputOffset)
             Label2.Text = "offset: " & inputOffset
         End If

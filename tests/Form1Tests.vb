@@ -78,6 +78,9 @@ Public Class Form1Tests
         Assert.Equal(New Byte() {1, 2, 3, 4, 5, 255}, File.ReadAllBytes(binPath))
         Assert.Equal("Tamanho do mapa: X= 3 Y= 2", form.Controls("Label1").Text)
         Assert.Equal("Conversão Realizada com sucesso!!!", shown(1))
+        ConvertMap("1,2" & vbCrLf & "3,4")
+        Assert.Equal(New Byte() {1, 2, 3, 4}, File.ReadAllBytes(binPath))
+        Assert.Equal("Tamanho do mapa: X= 2 Y= 2", form.Controls("Label1").Text)
     End Sub
 
     <Fact>
@@ -85,12 +88,16 @@ Public Class Form1Tests
         Click("CheckBox2")
         ConvertMap("1,2,3" & vbCrLf & "300,5,4660" & vbCrLf)
         Assert.Equal(New Byte() {0, 1, 0, 2, 0, 3, 1, 44, 0, 5, &H12, &H34}, File.ReadAllBytes(binPath))
+        File.Delete(binPath)
+        TypeOffset("10")
+        Assert.StartsWith("Um elemento da Matriz excede", ConvertMap("65530" & vbCrLf)(1))
+        Assert.False(File.Exists(binPath))
     End Sub
 
     <Fact>
     Public Sub OffsetIsAddedAndOnlyWholeNumbersAreTaken()
         TypeOffset("10")
-        For Each rejected In {"1.5", "1,5", "abc"}
+        For Each rejected In {"1.5", "1,5", "abc", "-5", "1e3"}
             TypeOffset(rejected)
         Next
         Assert.Equal("offset: 10", form.Controls("Label2").Text)
@@ -114,6 +121,7 @@ Public Class Form1Tests
         TypeOffset("10")
         Dim shown = ConvertMap("250,1" & vbCrLf)
         Assert.StartsWith("Um elemento da Matriz excede", shown(1))
+        Assert.StartsWith("Um elemento da Matriz excede", ConvertMap("70000" & vbCrLf)(1))
         Assert.False(File.Exists(binPath))
     End Sub
 End Class
