@@ -24,7 +24,7 @@ Public Class Form1
             ProgressBar1.Value = 0
             ProgressBar1.Step = 1
             ' There is one PerformStep per converted row.
-            ProgressBar1.Maximum = Convert.ToString(UBound(linhas))
+            ProgressBar1.Maximum = UBound(linhas)
 
             If (CheckBox1.Checked = True) Then
 
